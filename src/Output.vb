@@ -1837,6 +1837,102 @@ Module Output
         OutWriter.WriteLine(txt)
     End Sub
     ''' <summary>
+    ''' Appends a dashed connector from each box holding a goto (alone or as the clause of an if)
+    ''' to the box holding the statement with the goto's label. It runs in horizontal and vertical
+    ''' pieces to the right of all boxes, with the arrow at the target. A goto whose label is not
+    ''' in the unit gets no line.
+    ''' </summary>
+    Public Sub AddGotoLine(ByVal Out As String)
+        Dim delim As String = "##__delim__##"
+        Dim FileName As String = Form1.InDirName & "\" & Out & ".csv"
+        Dim NBox As Integer = 0
+        Dim BoxFirst(10000), BoxLast(10000) As Integer
+        Dim BoxLf(10000), BoxTp(10000), BoxWd(10000), BoxHt(10000) As Single
+        Dim MaxRt As Single = 0
+        Dim Rec, Fld As String
+        Dim f(10) As String
+        Dim i, j, k, n As Integer
+
+        Dim Rdr As New System.IO.StreamReader(New System.IO.FileStream(FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.None))
+        Do While Rdr.Peek <> -1
+            Rec = Rdr.ReadLine()
+            For k = 1 To 10
+                TakeHead(Rec, delim, Fld)
+                f(k) = Fld
+            Next
+            If Val(f(1)) >= 1 And Val(f(1)) < 100 Then
+                NBox = NBox + 1
+                BoxLf(NBox) = Val(f(2)) : BoxTp(NBox) = Val(f(3)) : BoxWd(NBox) = Val(f(4)) : BoxHt(NBox) = Val(f(5))
+                ' The last field is the seq range of the box, "first-last" or a single number.
+                TakeHead(Rec, delim, Fld)
+                BoxFirst(NBox) = Val(Fld)
+                BoxLast(NBox) = BoxFirst(NBox)
+                If InStr(Fld, "-") > 0 Then BoxLast(NBox) = Val(Mid(Fld, InStr(Fld, "-") + 1))
+                MaxRt = maxi(MaxRt, BoxLf(NBox) + BoxWd(NBox))
+            ElseIf Val(f(1)) = 100 Then
+                MaxRt = maxi(MaxRt, maxi(Val(f(2)), Val(f(4))))
+            End If
+        Loop
+        Rdr.Close()
+
+        Dim Wtr As New System.IO.StreamWriter(New System.IO.FileStream(FileName, System.IO.FileMode.Append, System.IO.FileAccess.Write, System.IO.FileShare.None))
+        Dim NL(1000), Tail(1000), Target As String
+        Dim Src, Dst, NLine As Integer
+        Dim X, Y1, Y2 As Single
+        NLine = 0
+        For i = 1 To Form1.mline
+            Call Extract(i, NL)
+            n = Form1.NItem(i)
+            ' The goto is the statement itself or the tail of it that follows an if's condition;
+            ' its label is the last name or number in it.
+            Target = ""
+            For k = 1 To n
+                For j = k To n
+                    Tail(j - k + 1) = NL(j)
+                Next
+                If MatchQx("<<<goto_StmtQ>>>", n - k + 1, Tail) Then
+                    For j = n To k Step -1
+                        If IntegerQ(NL(j)) OrElse VarQ(NL(j)) Then Target = NL(j) : Exit For
+                    Next
+                    Exit For
+                End If
+            Next
+            If Target = "" Then Continue For
+            Src = GotoBox(Form1.seq(i), NBox, BoxFirst, BoxLast)
+            Dst = 0
+            For j = 1 To Form1.mline
+                If j <> i AndAlso Form1.NItem(j) > 1 AndAlso LCase(Form1.z(j, 1)) = LCase(Target) Then
+                    Call Extract(j, Tail)
+                    If IntegerQ(Tail(1)) OrElse MatchQx("<<<label>>>", 2, Tail) Then
+                        Dst = GotoBox(Form1.seq(j), NBox, BoxFirst, BoxLast)
+                        Exit For
+                    End If
+                End If
+            Next
+            If Src = 0 Or Dst = 0 Then Continue For
+            NLine = NLine + 1
+            X = MaxRt + NLine * 0.5 * Form1.hsps
+            Y1 = BoxTp(Src) + 0.5 * BoxHt(Src)
+            Y2 = BoxTp(Dst) + 0.5 * BoxHt(Dst)
+            WriteLine(Wtr, BoxLf(Src) + BoxWd(Src), Y1, X, Y1, 0, 2, 0)
+            WriteLine(Wtr, X, Y1, X, Y2, 0, 2, 0)
+            WriteLine(Wtr, X, Y2, BoxLf(Dst) + BoxWd(Dst), Y2, 1, 2, 0)
+        Next
+        Wtr.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The last box written whose seq range holds the line, or 0 where none does.
+    ''' </summary>
+    Private Function GotoBox(ByVal Line As Integer, ByVal NBox As Integer, ByVal BoxFirst() As Integer, ByVal BoxLast() As Integer) As Integer
+        Dim b As Integer
+        GotoBox = 0
+        For b = 1 To NBox
+            If BoxFirst(b) <= Line And Line <= BoxLast(b) Then GotoBox = b
+        Next
+    End Function
+
+    ''' <summary>
     ''' Re-reads the record file and shifts every x so the leftmost point lands at 10. It then
     ''' rewrites the file with all lines first, followed by shapes grouped by code 0 to 6.
     ''' </summary>
