@@ -827,8 +827,7 @@ Module OM_Util
         ElseIf Form1.ILANG = 5 Then
             SymOpe1 = "'and'" : SymOpe2 = "'or'" : SymOpe3 = "" : SymOpe4 = ""
         ElseIf Form1.ILANG = 6 Then
-            MsgBox("form1.ILANG = 6")
-            Stop
+            SymOpe1 = "&&" : SymOpe2 = "||" : SymOpe3 = "" : SymOpe4 = ""
         ElseIf Form1.ILANG = 7 Then
             SymOpe1 = "&&" : SymOpe2 = "||" : SymOpe3 = "" : SymOpe4 = ""
         ElseIf Form1.ILANG = 8 Then

@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports System.Windows.Forms
 
+' The runs share Form1's shared state and the start folder's files, so they go one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's own code as a user does: a started Form1, the language, the input file
 ''' and the output chosen, then Button1's handler. Each message box is read and answered.
@@ -31,6 +34,7 @@ Module Chart
         For Each box As Form In Application.OpenForms.Cast(Of Form).ToList()
             If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
                 Messages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                Console.WriteLine("MsgBox: " & Messages.Last())
                 box.DialogResult = Answer
             End If
         Next

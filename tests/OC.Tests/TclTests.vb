@@ -1,0 +1,23 @@
+Public Class TclTests
+    <Fact>
+    Public Sub ChartsEachProcWithItsDecisionsLoopsAndCases()
+        Dim dir As String = Chart.Run("demo.tcl", 6, 2)
+        Dim site As String = Path.Combine(dir, "site")
+        Assert.Equal("Analysis Completed !!!", Chart.Messages.Last().Split(vbLf(0))(0))
+        Assert.True(File.Exists(Path.Combine(dir, "demo.log")))
+        Assert.True(File.Exists(Path.Combine(site, "math", "main.htm")))
+        Dim fact As String = File.ReadAllText(Path.Combine(site, "oc", "fact.svg"))
+        Dim main As String = File.ReadAllText(Path.Combine(site, "oc", "main.svg"))
+        ' The if/elseif/else of fact gives two decisions.
+        Assert.Equal(2, Diamonds(fact))
+        Assert.Contains("return 1", fact)
+        For Each box In {"for { set i 0 }", "foreach x", "while { $k &lt; 10 }", "switch $k", "default", "incr k", "return $total"}
+            Assert.Contains(box, main)
+        Next
+    End Sub
+
+    ''' <summary>The decisions of an SVG chart: polygons of four points (arrowheads have three).</summary>
+    Friend Shared Function Diamonds(ByVal svg As String) As Integer
+        Return svg.Split({vbLf}, StringSplitOptions.None).Count(Function(l) l.StartsWith("<polygon points=") AndAlso l.Split(""""c)(1).Split(","c).Length = 5)
+    End Function
+End Class
