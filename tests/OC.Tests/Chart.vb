@@ -49,6 +49,9 @@ Module Chart
         Directory.CreateDirectory(dir)
         File.Copy(Path.Combine("samples", sample), Path.Combine(dir, sample))
         Dim f As OC.Form1 = StartForm()
+        ' Unit names are counted over the whole process (a second run names its units _OVERLOAD_2),
+        ' so each run starts from none, as a new start of the program does.
+        OC.Form1.NModuleName = 0
         OC.Form1.ILANG = lang
         OC.Form1.IBrowser = browser
         OC.Form1.OmegaMath = (browser = 2)
