@@ -18,10 +18,10 @@ Module MAT
 	Public Sub MAT_BNF_BLK()
 		' Build BNF
 		
-		Form1.N_BNF_Item = 97
+		Form1.N_BNF_Item = 102
 		'******************************************************************************************************
 		Form1.BNF_head(1) = "<<<TitleQ>>>"
-		' N_BNF_Item is 97 because the heads run from 1 to 97. NBNF(i) always equals the last
+		' N_BNF_Item is 102 because the heads run from 1 to 102. NBNF(i) always equals the last
 		' column written for row i. Keep these counts in step by hand when a row or a token is
 		' added or removed, and renumber every later row if a row is deleted.
 		Form1.NBNF(1) = 1
@@ -1417,6 +1417,26 @@ Module MAT
 		Form1.BNF(97, 1) = "("
 		Form1.BNF(97, 2) = "<<<ListItemQ>>>"
 		Form1.BNF(97, 3) = ")"
+		'******************************************************************************************************
+		Form1.BNF_head(98) = "<<<EndDo_StmtQ1>>>"
+		Form1.NBNF(98) = 1
+		Form1.BNF(98, 1) = "<<<Not_Yet>>>"
+		'******************************************************************************************************
+		Form1.BNF_head(99) = "<<<Class_StmtQ>>>"
+		Form1.NBNF(99) = 1
+		Form1.BNF(99, 1) = "<<<Not_Yet>>>"
+		'******************************************************************************************************
+		Form1.BNF_head(100) = "<<<NameSpace_StmtQ>>>"
+		Form1.NBNF(100) = 1
+		Form1.BNF(100, 1) = "<<<Not_Yet>>>"
+		'******************************************************************************************************
+		Form1.BNF_head(101) = "<<<struct_Decl>>>"
+		Form1.NBNF(101) = 1
+		Form1.BNF(101, 1) = "<<<Not_Yet>>>"
+		'******************************************************************************************************
+		Form1.BNF_head(102) = "<<<NCL>>>"
+		Form1.NBNF(102) = 1
+		Form1.BNF(102, 1) = "<<<Not_Yet>>>"
 		
 		' NType2 counts the filled pairs. Type2StrgA(i) and Type2StrgB(i) belong together by
 		' index, so the two arrays must grow together.

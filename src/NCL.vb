@@ -11,7 +11,7 @@ Module NCL
         '~~~~~~~~~~~~~~~~~~~~~~~~~~   Specific to <<<NCL>>>
         '  Fortran BNF                 pseudo-BNF
         '  subroutine  hdr             <<<Function_StmtQ>>>
-		Form1.N_BNF_Item = 82
+		Form1.N_BNF_Item = 89
 		Form1.BNF_head(1) = "<<<Function_StmtQ>>>"
 		Form1.NBNF(1) = 1
 		Form1.BNF(1, 1) = "<<<Not_Yet>>>"
@@ -629,6 +629,52 @@ Module NCL
 		Form1.BNF_head(82) = "<<<With_StmtQ>>>"
 		Form1.NBNF(82) = 1
 		Form1.BNF(82, 1) = "<<<not_yet>>>"
+		Form1.BNF_head(83) = "<<<EndDo_StmtQ1>>>"
+		Form1.NBNF(83) = 1
+		Form1.BNF(83, 1) = "<<<Not_Yet>>>"
+		Form1.BNF_head(84) = "<<<Class_StmtQ>>>"
+		Form1.NBNF(84) = 1
+		Form1.BNF(84, 1) = "<<<Not_Yet>>>"
+		Form1.BNF_head(85) = "<<<NameSpace_StmtQ>>>"
+		Form1.NBNF(85) = 1
+		Form1.BNF(85, 1) = "<<<Not_Yet>>>"
+		' A function call, as in SQRTF(J), with or without arguments.
+		Form1.BNF_head(86) = "<<<FunQ>>>"
+		Form1.NBNF(86) = 12
+		Form1.BNF(86, 1) = "<<<VarQ>>>"
+		Form1.BNF(86, 2) = "("
+		Form1.BNF(86, 3) = "{{{"
+		Form1.BNF(86, 4) = "<<<ListQ>>>"
+		Form1.BNF(86, 5) = ",,,"
+		Form1.BNF(86, 6) = "<<<ListItemQ>>>"
+		Form1.BNF(86, 7) = "}}}"
+		Form1.BNF(86, 8) = ")"
+		Form1.BNF(86, 9) = "|||"
+		Form1.BNF(86, 10) = "<<<VarQ>>>"
+		Form1.BNF(86, 11) = "("
+		Form1.BNF(86, 12) = ")"
+		' A vector given by its components, as in VECTOR/1,0,0.
+		Form1.BNF_head(87) = "<<<VectorQ>>>"
+		Form1.NBNF(87) = 3
+		Form1.BNF(87, 1) = "vector"
+		Form1.BNF(87, 2) = "/"
+		Form1.BNF(87, 3) = "<<<ListQ>>>"
+		' A name, or an array element such as A(I).
+		Form1.BNF_head(88) = "<<<ObjectSingleQ>>>"
+		Form1.NBNF(88) = 10
+		Form1.BNF(88, 1) = "<<<VarQ>>>"
+		Form1.BNF(88, 2) = "|||"
+		Form1.BNF(88, 3) = "<<<VarQ>>>"
+		Form1.BNF(88, 4) = "("
+		Form1.BNF(88, 5) = "{{{"
+		Form1.BNF(88, 6) = "<<<ListQ>>>"
+		Form1.BNF(88, 7) = ",,,"
+		Form1.BNF(88, 8) = "<<<ListItemQ>>>"
+		Form1.BNF(88, 9) = "}}}"
+		Form1.BNF(88, 10) = ")"
+		Form1.BNF_head(89) = "<<<SpecialForm1>>>"
+		Form1.NBNF(89) = 1
+		Form1.BNF(89, 1) = "<<<Not_Yet>>>"
         '  '********************************************************
         '  '      Block Type II:
         '  '********************************************************

@@ -123,11 +123,7 @@ Module OM_Util
                 Next
             End If
 
-        ElseIf Form1.ILANG = 4 Then
-
-        ElseIf Form1.ILANG = 5 Then
-            MsgBox("form1.ILANG = 5")
-            Stop
+        ElseIf Form1.ILANG = 4 OrElse Form1.ILANG = 5 Then
 
         End If
 
@@ -605,8 +601,7 @@ Module OM_Util
         ElseIf Form1.ILANG = 4 Then
             SymOpe = "^"
         ElseIf Form1.ILANG = 5 Then
-            MsgBox("form1.ILANG = 5")
-            Stop
+            SymOpe = "**"
         End If
 
         For kk = 1 To n
@@ -939,18 +934,15 @@ Module OM_Util
         Dim j As Integer
 
 
-        ' ILANG 3 also splits at +. ILANG 4 returns at once with only n1 cleared, so n2 keeps the
+        ' ILANG 3 also splits at +. ILANG 4 and 5 return at once with only n1 cleared, so n2 keeps the
         ' caller's value.
         If Form1.ILANG = 1 OrElse Form1.ILANG = 2 Then
             SymOpe = "//"
         ElseIf Form1.ILANG = 3 Then
             SymOpe = "&"
-        ElseIf Form1.ILANG = 4 Then
+        ElseIf Form1.ILANG = 4 OrElse Form1.ILANG = 5 Then
             n1 = 0
             Exit Sub
-        ElseIf Form1.ILANG = 5 Then
-            MsgBox("form1.ILANG = 5")
-            Stop
         End If
 
         For kk = 1 To n

@@ -12,6 +12,11 @@ Module Chart
     Public Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
 
+    ''' <summary>The first line of each message after the time estimate.</summary>
+    Function Said() As String()
+        Return Messages.Skip(1).Select(Function(m) m.Split(vbLf(0))(0)).ToArray()
+    End Function
+
     Function StartForm() As OC.Form1
         Dim f As New OC.Form1
         f.Show()

@@ -3,7 +3,7 @@ Public Class TclTests
     Public Sub ChartsEachProcWithItsDecisionsLoopsAndCases()
         Dim dir As String = Chart.Run("demo.tcl", 6, 2)
         Dim site As String = Path.Combine(dir, "site")
-        Assert.Equal("Analysis Completed !!!", Chart.Messages.Last().Split(vbLf(0))(0))
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
         Assert.True(File.Exists(Path.Combine(dir, "demo.log")))
         Assert.True(File.Exists(Path.Combine(site, "math", "main.htm")))
         Dim fact As String = File.ReadAllText(Path.Combine(site, "oc", "fact.svg"))

@@ -2,7 +2,7 @@ Public Class VbTests
     <Fact>
     Public Sub ChartsAForLoopWithoutStep()
         Dim dir As String = Chart.Run("demo.bas", 3, 2)
-        Assert.Equal("Analysis Completed !!!", Chart.Messages.Last().Split(vbLf(0))(0))
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
         Dim total As String = File.ReadAllText(Path.Combine(dir, "site", "oc", "Total.svg"))
         Assert.Contains("For i=1 To n" & vbLf, total.Replace(" " & vbLf, vbLf))
         Assert.Contains("For i=1 To n Step 2", total)
