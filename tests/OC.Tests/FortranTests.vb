@@ -3,11 +3,52 @@ Public Class FortranTests
     Public Sub ChartsToHtml()
         Dim dir As String = Chart.Run("demo.f", 1, 2)
         Dim site As String = Path.Combine(dir, "site")
-        Assert.Contains("Analysis Completed !!!" & vbLf & "Please use", String.Join("|", Chart.Messages))
-        For Each page In {"index.htm", "menu.htm", "Altname.htm", "script/Title.js", "code/DEMO.htm", "oc/DEMO.svg", "oc/SHOW.svg", "math/DEMO.htm"}
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        For Each page In {"index.htm", "menu.htm", "Altname.htm", "startup/oc.htm", "script/Title.js", "code/DEMO.htm", "oc/DEMO.htm", "oc/DEMO.svg", "oc/SHOW.svg", "math/DEMO.htm"}
             Assert.True(File.Exists(Path.Combine(site, page)), page)
         Next
+        Assert.Equal({"DEMO", "SHOW"}, File.ReadAllLines(Path.Combine(site, "menu.htm")).Where(Function(l) l.StartsWith("<option value=""") AndAlso Not l.Contains("selected")).Select(Function(l) l.Split(">"c)(1).Split("<"c)(0)))
         Dim svg As String = File.ReadAllText(Path.Combine(site, "oc/DEMO.svg"))
-        Assert.Contains("CALL SHOW", svg)
+        Assert.Equal(2, TclTests.Diamonds(svg))
+        Assert.Contains("CALL SHOW (X)", svg)
+        Assert.Contains("<m:math>", File.ReadAllText(Path.Combine(site, "math/DEMO.htm")))
+        Assert.False(File.Exists(Path.Combine(dir, "demo.log")))
+    End Sub
+
+    <Fact>
+    Public Sub ChartsToTheWorkbook()
+        Dim dir As String = Chart.Run("demo.f", 1, 1)
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        Dim book As String() = File.ReadAllLines(Path.Combine(dir, "out.xls"))
+        Assert.Equal({"[SHOW]", "[DEMO]"}, book.Where(Function(l) l.StartsWith("[")))
+        Assert.Equal(2, book.Count(Function(l) l.StartsWith("FlowchartDecision" & vbTab)))
+        Assert.Contains(book, Function(l) l.StartsWith("Textbox" & vbTab) AndAlso l.Contains(vbTab & "CALL SHOW (X) " & vbTab))
+        Assert.Contains(book, Function(l) l.StartsWith("Line" & vbTab) AndAlso l.EndsWith(vbTab & "arrow"))
+    End Sub
+
+    <Fact>
+    Public Sub ChartsToDatWithItsViewers()
+        Dim dir As String = Chart.Run("demo.f", 1, 3)
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        Dim dat As String() = File.ReadAllLines(Path.Combine(dir, "out.dat"))
+        Assert.Equal(2, dat.Count(Function(l) l = "PAGE"))
+        Assert.Equal(2, dat.Count(Function(l) l = "Decision"))
+        For Each viewer In {"oc.xls", "oc.vsd", "comdlg32.ocx"}
+            Assert.True(File.Exists(Path.Combine(dir, viewer)), viewer)
+        Next
+    End Sub
+
+    ''' <summary>Each goto gets a dashed red connector of three pieces ending at 20 CONTINUE.</summary>
+    <Fact>
+    Public Sub DrawsGotoLinesOnlyWhenSet()
+        Dim dir As String = Chart.Run("demo.f", 1, 2, Sub() OC.Form1.GOTO_Line = True)
+        Dim dashed = File.ReadAllLines(Path.Combine(dir, "site", "oc", "DEMO.svg")).Where(Function(l) l.Contains("stroke-dasharray") AndAlso l.Contains("RGB(255, 0, 0)")).ToArray()
+        Assert.Equal(6, dashed.Length)
+        Dim arrowEnds = File.ReadAllLines(Path.Combine(dir, "site", "oc", "DEMO.svg")).Where(Function(l) l.StartsWith("<polygon") AndAlso l.Contains("fill=""RGB(255, 0, 0)""")).ToArray()
+        Assert.Equal(2, arrowEnds.Length)
+        Assert.Equal(arrowEnds(0), arrowEnds(1))
+
+        dir = Chart.Run("demo.f", 1, 2, Sub() OC.Form1.GOTO_Line = False)
+        Assert.DoesNotContain("stroke-dasharray", File.ReadAllText(Path.Combine(dir, "site", "oc", "DEMO.svg")))
     End Sub
 End Class

@@ -1,0 +1,22 @@
+Public Class OtherLanguageTests
+    <Fact>
+    Public Sub ChartsCFunctionsAndKeepsTheLog()
+        Dim dir As String = Chart.Run("demo.c", 7, 2)
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        Dim svg As String = File.ReadAllText(Path.Combine(dir, "site", "oc", "total.svg"))
+        Assert.Equal(3, TclTests.Diamonds(svg))
+        Assert.Contains("switch (n)", svg)
+        Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "main.svg")))
+        Assert.True(File.Exists(Path.Combine(dir, "demo.log")))
+    End Sub
+
+    <Fact>
+    Public Sub ChartsFortran90FreeForm()
+        Dim dir As String = Chart.Run("demo.f90", 2, 2)
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        Dim svg As String = File.ReadAllText(Path.Combine(dir, "site", "oc", "demo.svg"))
+        Assert.Equal(1, TclTests.Diamonds(svg))
+        Assert.Contains("select case (n)", svg.ToLower())
+        Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "show.svg")))
+    End Sub
+End Class
