@@ -51,4 +51,23 @@ Public Class FortranTests
         dir = Chart.Run("demo.f", 1, 2, Sub() OC.Form1.GOTO_Line = False)
         Assert.DoesNotContain("stroke-dasharray", File.ReadAllText(Path.Combine(dir, "site", "oc", "DEMO.svg")))
     End Sub
+    <Fact>
+    Public Sub ChartsAtMostThreeUnitsInTheDemo()
+        Dim dir As String = Chart.Run("four.f", 1, 2)
+        Assert.Equal({"S1.svg", "S2.svg", "S3.svg"}, Directory.GetFiles(Path.Combine(dir, "site", "oc"), "*.svg").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+    End Sub
+
+    <Fact>
+    Public Sub AsksForTheInputAndTheOutputFirst()
+        Dim f As OC.Form1 = Chart.StartForm()
+        OC.Form1.InFileName = ""
+        Chart.Click(f, "Button1_Click")
+        Assert.Equal({"You have not specify the input file name yet!!!"}, Chart.Messages)
+        OC.Form1.InFileName = Path.Combine("samples", "demo.f")
+        OC.Form1.IBrowser = 2
+        OC.Form1.OutDir_SVG = ""
+        Chart.Click(f, "Button1_Click")
+        Assert.Equal({"You have not specify the output directory name yet!!!"}, Chart.Messages)
+        f.Close()
+    End Sub
 End Class
