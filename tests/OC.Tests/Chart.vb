@@ -23,6 +23,11 @@ Module Chart
         Return f
     End Function
 
+    ''' <summary>A control of the form, by its name.</summary>
+    Function Ctl(Of T)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), T)
+    End Function
+
     Sub Click(ByVal f As Form, ByVal handler As String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, AddressOf AnswerBoxes
