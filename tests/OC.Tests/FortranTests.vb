@@ -1,6 +1,7 @@
 Public Class FortranTests
     <Fact>
     Public Sub ChartsToHtml()
+        Dim runs As Integer = File.ReadAllLines(Path.Combine(OC.Form1.DR, "run.log")).Length
         Dim dir As String = Chart.Run("demo.f", 1, 2)
         Dim site As String = Path.Combine(dir, "site")
         Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
@@ -13,6 +14,20 @@ Public Class FortranTests
         Assert.Contains("CALL SHOW (X)", svg)
         Assert.Contains("<m:math>", File.ReadAllText(Path.Combine(site, "math/DEMO.htm")))
         Assert.False(File.Exists(Path.Combine(dir, "demo.log")))
+        Assert.Equal(runs + 1, File.ReadAllLines(Path.Combine(OC.Form1.DR, "run.log")).Length)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingTheEstimateEndsTheRun()
+        Chart.Answer = System.Windows.Forms.DialogResult.Cancel
+        Try
+            Dim dir As String = Chart.Run("demo.f", 1, 2)
+            Assert.Single(Chart.Messages)
+            Assert.Empty(Directory.GetFiles(Path.Combine(dir, "site", "oc")))
+            Assert.Empty(Directory.GetFiles(OC.Form1.DR, "tmp*"))
+        Finally
+            Chart.Answer = System.Windows.Forms.DialogResult.OK
+        End Try
     End Sub
 
     <Fact>
