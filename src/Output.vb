@@ -1877,7 +1877,7 @@ Module Output
 
         Dim Wtr As New System.IO.StreamWriter(New System.IO.FileStream(FileName, System.IO.FileMode.Append, System.IO.FileAccess.Write, System.IO.FileShare.None))
         Dim NL(1000), Tail(1000), Target As String
-        Dim Src, Dst, NLine As Integer
+        Dim Src, Dst, NLine, NTail As Integer
         Dim X, Y1, Y2 As Single
         NLine = 0
         For i = 1 To Form1.mline
@@ -1887,10 +1887,8 @@ Module Output
             ' its label is the last name or number in it.
             Target = ""
             For k = 1 To n
-                For j = k To n
-                    Tail(j - k + 1) = NL(j)
-                Next
-                If MatchQx("<<<goto_StmtQ>>>", n - k + 1, Tail) Then
+                Call EXTRT(n, NL, k, n, NTail, Tail)
+                If MatchQx("<<<goto_StmtQ>>>", NTail, Tail) Then
                     For j = n To k Step -1
                         If IntegerQ(NL(j)) OrElse VarQ(NL(j)) Then Target = NL(j) : Exit For
                     Next
