@@ -186,7 +186,7 @@ Module size1
         ElseIf Form1.ILANG = 5 Then
             ifinalflag = (MatchQx("<<<Continue_StmtQ>>>", Form1.NItem(RangeA), talias_raw))
 
-            itabflag = False
+            itabflag = (RangeA = RangeB AndAlso MatchQx("<<<TitleQ>>>", Form1.NItem(RangeA), talias_raw))
         ElseIf Form1.ILANG = 6 Then
 
             ifinalflag = (RangeA = RangeB AndAlso MatchQx("<<<return_StmtQ>>>", Form1.NItem(RangeA), talias_raw))
