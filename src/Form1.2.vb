@@ -106,6 +106,9 @@ Partial Public Class Form1
         End If
 
 
+        ' Unit names are counted for this run only, so overloads of an earlier run don't count.
+        NModuleName = 0
+
         ' The start time is saved here and read back at the end to get the run time. It is written
         ' only after the input and output names have passed the checks above.
         Dim ff As New System.IO.FileStream(DR & "\starting.dat", FileMode.Create, FileAccess.Write, FileShare.None)

@@ -6,7 +6,6 @@ Module OC
     Sub OmegaChartX(ByVal WTR As StreamWriter, ByVal infile As String, ByRef ProgramUnitName As String, ByVal LogWtr As StreamWriter)
         Dim j, k, U, MTLin, MXDepth, u1 As Integer
         Dim kb(5000), ka(5000) As Integer
-        Form1.P = "X"
         Dim txx() As Integer
         Dim label(), abc() As String
 

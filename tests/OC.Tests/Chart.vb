@@ -53,15 +53,13 @@ Module Chart
     ''' <summary>
     ''' Charts samples\sample into a new folder with output 1 (Excel), 2 (HTML) or 3 (DAT), and
     ''' returns the folder, after applying the settings: the input's copy and its log, out.xls, site\ or out.dat.
+    ''' It runs in the started form given, or in a new one that it closes.
     ''' </summary>
-    Function Run(ByVal sample As String, ByVal lang As Integer, ByVal browser As Integer, Optional ByVal settings As Action = Nothing) As String
+    Function Run(ByVal sample As String, ByVal lang As Integer, ByVal browser As Integer, Optional ByVal settings As Action = Nothing, Optional ByVal started As OC.Form1 = Nothing) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "oc" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         File.Copy(Path.Combine("samples", sample), Path.Combine(dir, sample))
-        Dim f As OC.Form1 = StartForm()
-        ' Unit names are counted over the whole process (a second run names its units _OVERLOAD_2),
-        ' so each run starts from none, as a new start of the program does.
-        OC.Form1.NModuleName = 0
+        Dim f As OC.Form1 = If(started, StartForm())
         OC.Form1.ILANG = lang
         OC.Form1.IBrowser = browser
         OC.Form1.OmegaMath = (browser = 2)
@@ -74,7 +72,7 @@ Module Chart
         OC.Form1.OutDir_DAT = dir
         If settings IsNot Nothing Then settings()
         Click(f, "Button1_Click")
-        f.Close()
+        If started Is Nothing Then f.Close()
         Return dir
     End Function
 End Module

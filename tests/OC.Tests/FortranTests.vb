@@ -66,10 +66,15 @@ Public Class FortranTests
         dir = Chart.Run("demo.f", 1, 2, Sub() OC.Form1.GOTO_Line = False)
         Assert.DoesNotContain("stroke-dasharray", File.ReadAllText(Path.Combine(dir, "site", "oc", "DEMO.svg")))
     End Sub
+    ''' <summary>Each run of one session keeps the demo's three-unit cap and names its units as the first.</summary>
     <Fact>
     Public Sub ChartsAtMostThreeUnitsInTheDemo()
-        Dim dir As String = Chart.Run("four.f", 1, 2)
-        Assert.Equal({"S1.svg", "S2.svg", "S3.svg"}, Directory.GetFiles(Path.Combine(dir, "site", "oc"), "*.svg").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Dim started As OC.Form1 = Chart.StartForm()
+        For pass = 1 To 2
+            Dim dir As String = Chart.Run("four.f", 1, 2, Nothing, started)
+            Assert.Equal({"S1.svg", "S2.svg", "S3.svg"}, Directory.GetFiles(Path.Combine(dir, "site", "oc"), "*.svg").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Next
+        started.Close()
     End Sub
 
     <Fact>
