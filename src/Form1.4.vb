@@ -277,7 +277,7 @@ Partial Public Class Form1
         If OmegaMath Then
             ch = "   <frameset rows=" & Qt("90%,10%") & ">"
             FO.WriteLine(ch)
-            ch = "      <frame src=" & Qt("startup\OC.htm") & " name=" & Qt("") & ">"
+            ch = "      <frame src=" & Qt("startup\oc.htm") & " name=" & Qt("") & ">"
             FO.WriteLine(ch)
             ch = "      <frame src=" & Qt("startup\math.htm") & " name=" & Qt("frm_math") & ">"
             FO.WriteLine(ch)

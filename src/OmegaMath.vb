@@ -233,6 +233,7 @@ Module OmegaMath
             EXTRT(n, x, 2, n, n1, x1)
             OM_expr(1, OM_Wtr, n1, x1)
             OM_Wtr.WriteLine("</m:mrow>")
+            GoTo Continue_2
         ElseIf MatchQx("<<<AtomQ>>>", n, x) Then
 
             For i = 1 To n
@@ -243,12 +244,14 @@ Module OmegaMath
                 End If
             Next i
             OM_Wtr.WriteLine("<m:mi>" & Strn1 & "</m:mi>")
+            GoTo Continue_2
 
         ElseIf Form1.ILANG = 7 AndAlso MatchQx("<<<AddressOf>>>", n, x) Then
             For i = 1 To n
                 Strn2 = Strn2 & x(i)
             Next i
             OM_Wtr.WriteLine("<m:mi>" & Strn2 & "</m:mi>")
+            GoTo Continue_2
 
         ElseIf Form1.ILANG = 7 AndAlso MatchQx("<<<CastedExprQ>>>", n, x) Then
             If x(1) = "(" Then

@@ -12,7 +12,12 @@ Public Class FortranTests
         Dim svg As String = File.ReadAllText(Path.Combine(site, "oc/DEMO.svg"))
         Assert.Equal(2, TclTests.Diamonds(svg))
         Assert.Contains("CALL SHOW (X)", svg)
-        Assert.Contains("<m:math>", File.ReadAllText(Path.Combine(site, "math/DEMO.htm")))
+        ' Each frame names a page of the site, and the formula of X = X + I names each name once.
+        For Each frame As Match In Regex.Matches(File.ReadAllText(Path.Combine(site, "index.htm")), "src=""([^""]*)""")
+            Assert.True(File.Exists(Path.Combine(site, frame.Groups(1).Value.Replace("\", "/"))), frame.Value)
+        Next
+        Dim line8 As String = File.ReadAllText(Path.Combine(site, "math/DEMO.htm")).Split({"[line 8]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
+        Assert.Equal({"X", "X", "I"}, Regex.Matches(line8, "<m:m[in]>\s*([^<]*?)\s*</m:m[in]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
         Assert.False(File.Exists(Path.Combine(dir, "demo.log")))
         Assert.Equal(runs + 1, File.ReadAllLines(Path.Combine(OC.Form1.DR, "run.log")).Length)
     End Sub
