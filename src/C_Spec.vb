@@ -243,7 +243,7 @@ Module C_Spec
             Z1 = Form1.InTxt(i)
             ' "else" is padded first. The joins below cover one to five blanks between "else" and
             ' "if", counting the blanks added here.
-            RepStrgAll(Z1, "else", "  else  ", Form1.InTxt(i))
+            Form1.InTxt(i) = System.Text.RegularExpressions.Regex.Replace(Z1, "\belse\b", "  else  ")
 
             Z1 = Form1.InTxt(i)
             RepStrgAll(Z1, "else if", " elseif ", Form1.InTxt(i))
@@ -625,6 +625,7 @@ Module C_Spec
                     j = InStr(i1, Form1.TxtAll, "}")
                     i1 = j + 1
                 Loop Until DeepParen(j) = 1 Or j = 0
+                If j = 0 Then j = Len(Form1.TxtAll)
                 ' A block right after '=', "struct" or "union" (the word before the '{', or the
                 ' one before that) is not split off. The search goes on past its '}', so it stays
                 ' inside the current piece.
@@ -1195,9 +1196,8 @@ Module C_Spec
             k1 = iterm_while + 1
         Loop Until DeepParen(iterm_while) = k
         If iterm_while < i0To Then
-            C_WHILE_treatment = txt
-
-            GoTo 209
+            k1 = i0To + 1
+            GoTo 9000
         End If
         Cond = bk(MID1(txt, i0To + 1, iterm_while - 1))
         RemoveLeadingBlank(Cond)
@@ -1855,7 +1855,7 @@ Module C_Spec
         Loop Until DeepParen(ib) = k
         j = ib
         Do
-            If Mid(txt, j, 13).ToLower <> "}   catch (" AndAlso Mid(txt, j, 14).ToLower <> "}     " + Chr(&HAE) + "catch (" Then
+            If Mid(txt, j, 11).ToLower <> "}   catch (" AndAlso Mid(txt, j, 14).ToLower <> "}     " + Chr(&HAE) + "catch (" Then
                 Exit Do
             End If
 
@@ -1984,7 +1984,7 @@ Module C_Spec
         'Find out the last class name
         i3 = InStr(k + 1, txt, "class")
 
-        While i3 > 0
+        While i3 > 0 AndAlso i3 < i1
             k = i3
             i3 = InStr(k + 1, txt, "class")
 
@@ -2219,6 +2219,9 @@ Module C_Spec
         ElseIf Mid(txt, j0, 2) = "/*" Then
             j1 = InStr(j0, txt, "*/")
             j1 = j1 + 1
+        Else
+            RR = Left(txt, j0) + RR(Right(txt, Len(txt) - j0))
+            GoTo ENDN
         End If
         If j1 = 0 Then
             RR = txt
@@ -2246,6 +2249,8 @@ ENDN:
 
             j2 = InStr(j1 + 1, x, Chr(34))
             y = MID1(x, j1 + 1, j2 - 1)
+            RepStrgAll(y, Chr(&HAE) + "//", "//", y1)
+            y = y1
             RepStrgAll(y, "//", " ", y1)
             y = y1
             DoubleQuoteProcessing = MID1(x, 1, j1) & y & Chr(34) & DoubleQuoteProcessing(Right(x, Len(x) - j2))
