@@ -1326,7 +1326,7 @@ Module FTN
         BNF(97, 4) = "end"
         BNF(97, 5) = "[[["
         BNF(97, 6) = "{{{"
-        BNF(97, 7) = "program"
+        BNF(97, 7) = "block"
         BNF(97, 8) = ",,,"
         BNF(97, 9) = "!"
         BNF(97, 10) = "}}}"
