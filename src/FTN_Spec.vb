@@ -92,7 +92,7 @@ Module FTN_Spec
                 LineNoContinue = 3
             End If
             '---
-            For i = n To 1 Step -1
+            For i = LineNoContinue + 1 To n
                 If LineDepthArr(i) = LineDepthArr(LineNoContinue) Then
                     If x(i) = ")" Then
                         ContinueMark = i
