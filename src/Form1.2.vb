@@ -491,6 +491,9 @@ Partial Public Class Form1
         IVal = (Hour(CDate(CTrans)) * 60 + Minute(CDate(CTrans)))
         ITime2 = (Hour(Now()) * 60 + Minute(Now()))
         ITime = ITime2 - IVal
+        If ITime < 0 Then
+            ITime = ITime + 1440
+        End If
 
         Dim fsm As New System.IO.FileStream(DR & "\run.log", FileMode.Append, FileAccess.Write, FileShare.None)
         Dim swm As New StreamWriter(fsm)
