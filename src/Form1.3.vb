@@ -228,7 +228,7 @@ Partial Public Class Form1
         ' Only the visible text is set here. The selection is made by matching the list entries
         ' added above.
         If ILANG = 1 Then
-            ComboBox1.Text = "Fortran 77 & Fortran90 Fixed Form"
+            ComboBox1.Text = "Fortran77 & Fortran90 Fixed Form"
         ElseIf ILANG = 2 Then
             ComboBox1.Text = "Fortran90 Free Form"
         ElseIf ILANG = 3 Then
@@ -250,9 +250,9 @@ Partial Public Class Form1
         ElseIf ILANG = 10 Then
             ComboBox1.Text = "Javascript"
         ElseIf ILANG = 11 Then
-            ComboBox1.Text = "Python"
-        ElseIf ILANG = 12 Then
             ComboBox1.Text = "PHP"
+        ElseIf ILANG = 12 Then
+            ComboBox1.Text = "Python"
         ElseIf ILANG = 13 Then
             ComboBox1.Text = "EES"
         ElseIf ILANG = 14 Then
