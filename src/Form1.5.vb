@@ -12,6 +12,7 @@ Partial Public Class Form1
         Dim Fs As New FileStream(FName, FileMode.Open, FileAccess.Read, FileShare.None)
         Dim SR As New StreamReader(Fs)
         Dim strRight As String
+        Try
         While SR.Peek <> -1
             Dim tegs As String
             tegs = SR.ReadLine
@@ -197,8 +198,10 @@ Partial Public Class Form1
                 DividerRatio = CSng(Val(strRight))
             End If
         End While
+        Finally
         SR.Close()
         Fs.Close()
+        End Try
     End Sub
     Public Shared Sub CfgWrite(ByVal FName As String)
         ' FileMode.Create replaces any existing file, so a setting not written below is gone from
