@@ -11,6 +11,7 @@ Partial Public Class FORM2
         ' alpha 0 draws a fully transparent frame.
         Dim y As New Pen(Color.FromArgb(Form1.BDR2), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
 
@@ -24,6 +25,7 @@ Partial Public Class FORM2
     Private Sub PictureBox19_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox19.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR3), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox18_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox18.Click
@@ -34,6 +36,7 @@ Partial Public Class FORM2
     Private Sub PictureBox18_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox18.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR4), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox23_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox23.Click
@@ -44,6 +47,7 @@ Partial Public Class FORM2
     Private Sub PictureBox23_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox23.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR5), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox22_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox22.Click
@@ -54,6 +58,7 @@ Partial Public Class FORM2
     Private Sub PictureBox22_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox22.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR6), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox21_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox21.Click
@@ -64,6 +69,7 @@ Partial Public Class FORM2
     Private Sub PictureBox21_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox21.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR7), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox20.Click
@@ -74,6 +80,7 @@ Partial Public Class FORM2
     Private Sub PictureBox20_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox20.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR8), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
 
@@ -85,6 +92,7 @@ Partial Public Class FORM2
     Private Sub PictureBox27_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox27.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR9), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox26_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox26.Click
@@ -95,6 +103,7 @@ Partial Public Class FORM2
     Private Sub PictureBox26_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox26.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR10), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox25_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox25.Click
@@ -105,6 +114,7 @@ Partial Public Class FORM2
     Private Sub PictureBox25_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox25.Paint
         Dim y As New Pen(Color.FromArgb(Form1.BDR11), 2)
         e.Graphics.DrawRectangle(y, 1, 1, 38, 14)
+        y.Dispose()
     End Sub
 
     Private Sub PictureBox24_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox24.Click
