@@ -75,7 +75,7 @@ Module ListUtil
     
     Sub TakeListHead(ByRef n As Integer, ByRef x() As String, ByVal C As String, ByRef nhead As Integer, ByRef head() As String)
 
-		Dim p(500) As Integer
+		Dim p(System.Math.Max(n, 500)) As Integer
 		Dim i As Integer
 		Dim j As Integer
 				
@@ -84,7 +84,7 @@ Module ListUtil
 		j = 0
 		For i = 1 To n
 			' Only a separator whose depth is 0 splits the list; p holds depths for entries 1 to
-			' 500.
+			' n.
 			If x(i) = C And p(i) = 0 Then
 				j = i
 				Exit For
