@@ -28,6 +28,9 @@ Module MATLAB_Spec
                 ElseIf p2 > p1 AndAlso p1 > 0 Then
                     head = Mid(x(I), p1 + 1, p2 - p1 - 1)
                     RemoveTrailingBlank(head) : RemoveLeadingBlank(head)
+                ElseIf p2 = 0 Then
+                    If p1 > 0 Then head = Mid(x(I), p1 + 1) Else head = Mid(x(I), 10)
+                    RemoveTrailingBlank(head) : RemoveLeadingBlank(head)
                 Else
                     MsgBox("from Matlab spec.")
                 End If
@@ -241,6 +244,9 @@ Module MATLAB_Spec
 
         ' The remaining blanks are element separators. "[ 1  2 ; 3 4 ]" becomes "[,1,2;3,4,]", and
         ' the last two steps then give "[1,2;3,4]".
+        For Each op As String In New String() {"+", "-", "*", "/", "^", ".*", "./", ".^"}
+            RepStrgAll(x, Chr(32) & op & Chr(32), op, tmp) : x = tmp
+        Next op
         RepStrgAll(x, Chr(32), ",", tmp) : x = tmp
         RepStrgAll(x, ",;", ";", tmp) : x = tmp
         RepStrgAll(x, ";,", ";", tmp) : x = tmp
@@ -430,7 +436,13 @@ Module MATLAB_Spec
     Sub ThreeDotProc(ByRef x As String)
         If Right(x, 3) = "..." Then
             Dim J1, J2 As Integer
-            J1 = InStr(x, "%") : J2 = InStr(x, "...")
+            Dim code(Len(x)) As Byte
+            StrgCoding(x, code)
+            J1 = 0
+            For J2 = 1 To Len(x)
+                If Mid(x, J2, 1) = "%" AndAlso code(J2) = 0 Then J1 = J2 : Exit For
+            Next J2
+            J2 = Len(x) - 2
             ' The dots belong to a trailing comment, so they are blanked and the line is not
             ' joined with the next.
             If J1 > 0 AndAlso J2 > J1 Then Mid(x, J2, 3) = "   "
