@@ -1149,11 +1149,11 @@ MatchPattern:
         iUSC = InStr(x, "_")
         If iUSC = 0 Then
             iDOT = InStr(x, ".")
-            ' Without a dot only the position of the first # is checked: it must be the last
-            ' character, as in "123#".
+            ' Without a dot the first # must be the last character and an integer must precede
+            ' it, as in "123#".
             If iDOT = 0 Then
-                If InStr(x, "#") = Len(x) Then
-                    ReaLQ = True
+                If lenString > 0 AndAlso InStr(x, "#") = lenString Then
+                    ReaLQ = IntegerQ(Left(x, lenString - 1))
                 Else
                     ReaLQ = False
                 End If
@@ -1388,7 +1388,7 @@ MatchPattern:
         If Not KeyWordsQ AndAlso x <> "function" _
         AndAlso x <> "if" AndAlso x <> "elseif" AndAlso x <> "else" AndAlso x <> "endif" AndAlso x <> "do" AndAlso x <> "for" AndAlso x <> "loop" AndAlso x <> "call" AndAlso x <> "with" _
                AndAlso x <> "structure" AndAlso x <> "fileopen" AndAlso x <> "fileclose" AndAlso x <> "open" AndAlso x <> "close" AndAlso x <> "inputstring" AndAlso x <> "read" _
-               AndAlso x <> "print" AndAlso x <> "write" AndAlso x <> "fileget" AndAlso x <> "filegetObject" AndAlso x <> "fileput" AndAlso x <> "fileputObject" AndAlso x <> "encode" AndAlso x <> "decode" _
+               AndAlso x <> "print" AndAlso x <> "write" AndAlso x <> "fileget" AndAlso x <> "filegetobject" AndAlso x <> "fileput" AndAlso x <> "fileputobject" AndAlso x <> "encode" AndAlso x <> "decode" _
                AndAlso x <> "try" AndAlso x <> "catch" AndAlso x <> "finally" AndAlso x <> "return" Then
             KeyWordsQ = False
         Else
