@@ -31,28 +31,28 @@ Module Module11
         Dim TmpF As String
         Dim TmpSNG, TmpSN2 As Single
 
-        ' Rows are stored from index 1 and index 0 stays empty. A file with more than 10000 rows
-        ' raises IndexOutOfRangeException.
-        ReDim XD(10000)
-        ReDim YD(10000)
-        ReDim TypeD(10000)
-        ReDim LayerD(10000)
-        ReDim ColorD(10000)
-        ReDim DashStyleD(10000)
-        ReDim XX1(10000)
-        ReDim YY1(10000)
+        ' Rows are stored from index 1 and index 0 stays empty, one slot for each line of the file.
+        Dim NRec As Integer = System.IO.File.ReadAllLines(Form1.InDirName & "\" & Out & ".csv").Length
+        ReDim XD(NRec)
+        ReDim YD(NRec)
+        ReDim TypeD(NRec)
+        ReDim LayerD(NRec)
+        ReDim ColorD(NRec)
+        ReDim DashStyleD(NRec)
+        ReDim XX1(NRec)
+        ReDim YY1(NRec)
 
 
-        ReDim BX(10000)
-        ReDim B(10000)
-        ReDim XR(10000)
-        ReDim YR(10000)
-        ReDim ZD(10000)
-        ReDim DP(10000)
-        ReDim UnsedD(10000)
-        ReDim NNode(10000)
-        ReDim ND1(10000)
-        ReDim ND(10000)
+        ReDim BX(NRec)
+        ReDim B(NRec)
+        ReDim XR(NRec)
+        ReDim YR(NRec)
+        ReDim ZD(NRec)
+        ReDim DP(NRec)
+        ReDim UnsedD(NRec)
+        ReDim NNode(NRec)
+        ReDim ND1(NRec)
+        ReDim ND(NRec)
 
         ' Fields are split on this whole string, not on commas. The same string separates fields
         ' in the output.
@@ -62,6 +62,7 @@ Module Module11
         Dim myCSV As New System.IO.FileStream(Form1.InDirName & "\" & Out & ".csv", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
         Dim readCSV As New System.IO.StreamReader(myCSV)
         i = 1
+        Try
         ' TakeHead is called once per field, so each row's field order must match the order of the
         ' reads below.
         While (readCSV.Peek() <> -1)
@@ -124,12 +125,15 @@ Module Module11
             End If
             i = i + 1
         End While
-        readCSV.Close()
-        myCSV.Close()
+        Finally
+            readCSV.Close()
+            myCSV.Close()
+        End Try
         NPath = i - 1
 
         Dim fs As New System.IO.FileStream(Form1.OutFile_DAT, IO.FileMode.Append, IO.FileAccess.Write, IO.FileShare.None)
         Dim sw As New System.IO.StreamWriter(fs)
+        Try
         TmpStr = "PAGE"
         sw.WriteLine(TmpStr)
         ' The page size adds a margin of 20 before dividing by 72, so Rtmax 700 and Hgt 520 give
@@ -154,6 +158,8 @@ Module Module11
                     TmpStr = "Preparation"
                 ElseIf TypeD(i) = 6 Then
                     TmpStr = "Terminator"
+                Else
+                    TmpStr = CStr(TypeD(i))
                 End If
                 sw.WriteLine(TmpStr)
 
@@ -187,14 +193,14 @@ Module Module11
         Dim MD1(), NODO1(), OD1(), NON1(), DSO1() As Integer
         Dim CO1(,) As Single
 
-        ReDim ONode(10000)
-        ReDim CoorOut(10000, 1000)
-        ReDim OD1(10000)
-        ReDim NODO1(10000)
-        ReDim CO1(10000, 1000)
-        ReDim MD1(10000)
-        ReDim NON1(10000)
-        ReDim DSO1(10000)
+        ReDim ONode(NRec)
+        ReDim CoorOut(NRec, 1000)
+        ReDim OD1(NRec)
+        ReDim NODO1(NRec)
+        ReDim CO1(NRec, 1000)
+        ReDim MD1(NRec)
+        ReDim NON1(NRec)
+        ReDim DSO1(NRec)
         ' Connectors start as two-point lines. MD1 and NON1 carry their NNode and ND values into
         ' the colour and dash-style parameters.
         ON1 = n0
@@ -213,6 +219,15 @@ Module Module11
         ' One pass can miss joins that only appear after an earlier merge, so passes repeat until
         ' the line count stops changing. Stage 1 joins collinear segments, and stage 2 chains the
         ' results into polylines.
+        If ON1 = 1 Then
+            NOut = 1
+            NODO1(1) = ONode(1)
+            For j = 1 To 2 * ONode(1)
+                CO1(1, j) = CoorOut(1, j)
+            Next j
+            OD1(1) = MD1(1)
+            DSO1(1) = NON1(1)
+        End If
         If ON1 >= 2 Then
             Call MatchConnect1(ON1, ONode, CoorOut, MD1, NON1, NOut, NODO1, CO1, OD1, DSO1, 1)
             Do While NOut <> ON1
@@ -265,8 +280,10 @@ Module Module11
             sw.WriteLine(TmpStr)
         Next j
 
-        sw.Close()
-        fs.Close()
+        Finally
+            sw.Close()
+            fs.Close()
+        End Try
 
     End Sub
 
