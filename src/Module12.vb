@@ -860,12 +860,12 @@ Module Module12
                 Cardinal = Str(n) & "th"
             End If
         Else
-            If n = 11 Then
-                Cardinal = " 11th"
-            ElseIf n = 12 Then
-                Cardinal = " 12th"
-            ElseIf n = 13 Then
-                Cardinal = " 13th"
+            If n Mod 100 = 11 Then
+                Cardinal = Str(n) & "th"
+            ElseIf n Mod 100 = 12 Then
+                Cardinal = Str(n) & "th"
+            ElseIf n Mod 100 = 13 Then
+                Cardinal = Str(n) & "th"
             Else
                 If Right(Str(n), 1) = 1 Then
                     Cardinal = Str(n) & "st"
@@ -1147,7 +1147,7 @@ Module Module12
         Next k
         ' Least-squares slope through the origin, sum(a*b) / sum(a*a). Example: the pairs (100, 2)
         ' and (200, 4) give 1000 / 50000 = 0.02, and with n = 500 the estimate is 10 minutes.
-        slope = sumxy / sumxx
+        If sumxx > 0 Then slope = sumxy / sumxx
         time1 = Math.Round(slope * n)
         ' Estimates below one minute are shown as 1.
         If time1 < 1 Then
@@ -1256,9 +1256,9 @@ Module Module12
     End Sub
 
     ''' <summary>
-    ''' Looks only at the first '' in x. If an odd number of quotes precede it, it lies inside a
-    ''' string and is overwritten with two blanks, which keeps the length and all later positions
-    ''' unchanged. Example: 'it''s' becomes 'it  s'.
+    ''' Looks at each '' in x in turn. The first one with an odd number of quotes before it lies
+    ''' inside a string and is overwritten with two blanks, which keeps the length and all later
+    ''' positions unchanged. Example: 'it''s' becomes 'it  s'.
     ''' </summary>
     Sub QuoteHandling1(ByVal x As String, ByRef y As String)
         Dim k As Integer
@@ -1270,14 +1270,18 @@ Module Module12
             y = x
             Exit Sub
         End If
-        before = Left(x, ndx1 - 1)
-        nquote = 0
-        For k = 1 To Len(before)
-            If Mid(x, k, 1) = "'" Then nquote = nquote + 1
-        Next k
-        If OddQ(nquote) Then
-            Mid(y, ndx1, 2) = "  "
-        End If
+        Do While ndx1 > 0
+            before = Left(x, ndx1 - 1)
+            nquote = 0
+            For k = 1 To Len(before)
+                If Mid(x, k, 1) = "'" Then nquote = nquote + 1
+            Next k
+            If OddQ(nquote) Then
+                Mid(y, ndx1, 2) = "  "
+                Exit Sub
+            End If
+            ndx1 = InStr(ndx1 + 2, x, "''")
+        Loop
 
     End Sub
 
