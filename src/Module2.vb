@@ -57,7 +57,7 @@ Module Module2
 						End If
 						' Column 6 is the fixed-form continuation column. A blank there starts a
 						' new statement.
-						If StrComp(Mid(x(q), 6, 1), " ") = 0 Then
+						If Len(x(q)) < 6 OrElse StrComp(Mid(x(q), 6, 1), " ") = 0 Then
 							NN = NN + 1
 							tmp(NN) = x(q)
 							NNN(NN) = q
@@ -930,6 +930,10 @@ err:
 						k = k + 1
 						CC(k) = tmp(m) & tmp(m + 1) & tmp(m + 2) & tmp(m + 3)
 						m = m + 4
+					Else
+						k = k + 1
+						CC(k) = tmp(m) & tmp(m + 1)
+						m = m + 2
 					End If
 				ElseIf TrailingForm2(tmp(m + 1)) Then 
 					k = k + 1
@@ -950,6 +954,10 @@ err:
 						k = k + 1
 						CC(k) = tmp(m) & tmp(m + 1) & tmp(m + 2) & tmp(m + 3) & tmp(m + 4)
 						m = m + 5
+					Else
+						k = k + 1
+						CC(k) = tmp(m) & tmp(m + 1) & tmp(m + 2)
+						m = m + 3
 					End If
 				ElseIf TrailingForm2(tmp(m + 2)) Then 
 					k = k + 1
