@@ -522,8 +522,8 @@ Module Module7
                         End If
                     End If
 
-                    If (MatchQx("<<<Catch_StmtQ>>>", (Form1.NItem(p)), y) _
-                        OrElse MatchQx("<<<Finally_StmtQ>>>", (Form1.NItem(p)), y)) Then
+                    If ((MatchQx("<<<Catch_StmtQ>>>", (Form1.NItem(p)), y) _
+                        OrElse MatchQx("<<<Finally_StmtQ>>>", (Form1.NItem(p)), y)) AndAlso (n = 1)) Then
 
                         Form1.DepthData(p) = BaseLevel
                         ' Each Catch or Finally line closes the section that began after First and
@@ -541,6 +541,10 @@ Module Module7
                         End If
 
                         n = n - 1
+
+                    ElseIf (MatchQx("<<<Try_StmtQ>>>", (Form1.NItem(p)), y)) Then
+
+                        n = n + 1
 
                     End If
                 Next p
