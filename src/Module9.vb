@@ -14,7 +14,8 @@ Module Module9
       Dim IS02() As Single, IS2() As Single
       Dim ISPC(), DataLine As String, TextData10 As String()
       Dim Color1 As String
-      ' Records are kept from index 1, so at most 10000 fit and index 0 is unused.
+      ' Records are kept from index 1 and index 0 is unused. The arrays grow when more records
+      ' are read.
       ReDim GraphText(10000)
       ReDim LineX1(10000), LineY1(10000), LineX2(10000), LineY2(10000)
       ReDim LineType(10000), ArrowSw(10000)
@@ -32,8 +33,15 @@ Module Module9
       IO.FileAccess.Read, _
       IO.FileShare.None)
       Dim sr8 As New System.IO.StreamReader(fs8)
+      Try
       i = 1
       Do While sr8.Peek <> -1
+         If i > UBound(GraphType) Then
+            ReDim Preserve GraphText(2 * i), LineX1(2 * i), LineY1(2 * i), LineX2(2 * i), LineY2(2 * i)
+            ReDim Preserve LineType(2 * i), ArrowSw(2 * i), IX(2 * i), IY(2 * i), GraphType(2 * i)
+            ReDim Preserve TextData10(2 * i), IS2(2 * i), IS02(2 * i), ShapeID(2 * i)
+            ReDim Preserve FGColor(2 * i), BGColor(2 * i), BDRColor(2 * i), FontSz(2 * i)
+         End If
          DataLine = sr8.ReadLine()
          ' Fields are taken from the front of the line one at a time, so the order of these calls
          ' must follow the column order of the record.
@@ -90,8 +98,10 @@ Module Module9
          End If
          i = i + 1
       Loop
-      sr8.Close()
-      fs8.Close()
+      Finally
+         sr8.Close()
+         fs8.Close()
+      End Try
       ' i was advanced past the last record, so RecFrom is the number of records read.
       RecFrom = i - 1
       Dim fs As New System.IO.FileStream _
@@ -107,7 +117,9 @@ Module Module9
       sw.WriteLine(ScrVal)
       ' The canvas adds 500 units beyond Rtmax and Hgt as a margin.
       ScrVal = "<svg width=" + Qt(Str(Rtmax + 500)) + " height=" _
-               + Qt(Str(Hgt + 500)) + " onload=" + Qt("LoadHandler(evt)") + " >"
+               + Qt(Str(Hgt + 500)) + " xmlns=" + Qt("http://www.w3.org/2000/svg") _
+               + " xmlns:xlink=" + Qt("http://www.w3.org/1999/xlink") _
+               + " onload=" + Qt("LoadHandler(evt)") + " >"
       sw.WriteLine(ScrVal)
       sw.WriteLine("<defs>")
       ' The shadows refer to this filter as url(#filter). It blurs by 5 units and shifts the
@@ -120,7 +132,7 @@ Module Module9
 
       ScrVal = "<rect x=" + Qt("10") + "      y=" + Qt("11") + "      width=" + Qt("165") _
                + "      height=" + Qt("13") + "      fill=" + Qt("red") _
-               + "      stroke=" + Qt("black") + "      stroke_width=" + Qt("2") + "/>"
+               + "      stroke=" + Qt("black") + "      stroke-width=" + Qt("2") + "/>"
       sw.WriteLine(ScrVal)
       ScrVal = "<text x=" + Qt("13") + " y=" + Qt("21") + " font-family=" + Qt("monospace") _
                + " font-size=" + Qt(Form1.FntSz) + " fill=" + Qt("yellow") + ">"
@@ -357,7 +369,7 @@ Module Module9
                   + "      rx=" + Qt("3") + "      ry=" + Qt("3") _
                   + "      width=" + Qt(Str(Wd)) + "      height=" + Qt(Str(Ht)) _
                   + "      fill=" + Qt(Bcolor2) + "      stroke=" + Qt(Liner2) _
-                  + "      stroke_width=" + Qt("2") + "/>"
+                  + "      stroke-width=" + Qt("2") + "/>"
          WTR1.WriteLine(ScrVal)
       ElseIf ShapeID = 2 Then
          WX1 = Lf + 0.5 * Wd
@@ -408,7 +420,7 @@ Module Module9
                   + "      rx=" + Qt(Str(0.5 * Ht)) + "      ry=" _
                   + Qt(Str(0.5 * Ht)) + "      width=" + Qt(Str(Wd)) + "      height=" _
                   + Qt(Str(Ht)) + "      fill=" + Qt(Bcolor2) + "      stroke=" _
-                  + Qt(Liner2) + "      stroke_width=" + Qt("2") + "/>"
+                  + Qt(Liner2) + "      stroke-width=" + Qt("2") + "/>"
          WTR1.WriteLine(ScrVal)
       End If
 
