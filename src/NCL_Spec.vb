@@ -86,7 +86,7 @@ Module NCL_Spec
         Dim s1, s2 As String
         Dim x1() As String
         Dim seq() As Integer
-        ReDim x1(20000), seq(2000)
+        ReDim x1(2 * nline), seq(2 * nline)
         Dim mline As Integer = 0
         For i = 1 To nline
             s2 = x(i)
@@ -153,13 +153,14 @@ Module NCL_Spec
             If (DividerQ(x1(i)) OrElse EmptyQ(x1(i))) Then
                 y(i) = ""
             ElseIf Not Match.CommentStrgQ(1, zz) Then
-                ' Following lines are appended, skipping blank ones, until one neither ends in "$"
-                ' nor is blank.
+                ' Following lines are appended, skipping blank ones and split-off comments, until one
+                ' neither ends in "$" nor is blank.
                 If Right(x1(i), 1) = "$" Then
                     y(i) = Left(x1(i), Len(x1(i)) - 1)
                     kc = 1
                     Do
-                        If Not EmptyQ(x1(i + kc)) Then
+                        If i + kc > mline Then Exit Do
+                        If Not EmptyQ(x1(i + kc)) AndAlso seq(i + kc) <> seq(i + kc - 1) Then
                             If Right(x1(i + kc), 1) = "$" Then
                                 s2 = Left(x1(i + kc), Len(x1(i + kc)) - 1)
                                 y(i) = y(i) & s2
@@ -168,7 +169,7 @@ Module NCL_Spec
                             End If
                         End If
                         kc = kc + 1
-                    Loop While Right(x1(i + kc - 1), 1) = "$" OrElse EmptyQ(x1(i + kc - 1))
+                    Loop While Right(x1(i + kc - 1), 1) = "$" OrElse EmptyQ(x1(i + kc - 1)) OrElse seq(i + kc - 1) = seq(i + kc - 2)
                 End If
             End If
             If kc >= 1 Then
