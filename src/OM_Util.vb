@@ -454,6 +454,7 @@ Module OM_Util
                     End If
                 End If
             Next
+            If n2 = 0 Then n1 = 0
         End If
 
         Exit Sub
