@@ -671,7 +671,7 @@ Module Output
                     X7 = X1
                     Y7 = Y6
                     X8 = X7
-                    Y8 = Y7 + 0.5 * Form1.hsps
+                    Y8 = Y7 + 0.5 * Form1.vsps
                     X9 = X1
                     ' Y9 is the decision box bottom; the true path runs straight from there down
                     ' to the join at Y7.
@@ -1249,8 +1249,8 @@ Module Output
 
             PieceOut(OutWriter, RangeA, RangeB, Ctr, Top, 1, Form1.FG5, Form1.BG5, Form1.BDR5, MK, KK, LineColor, DashStyle, False)
 
-            ' Only a trailing goto clears FootConnect; a trailing return leaves it true.
-            If MatchQx("<<<goto_StmtQ>>>", Form1.NItem(RangeB), NL) Then
+            ' A trailing goto or return clears FootConnect, as no tail is drawn.
+            If Not KK Then
                 FootConnect = False
             End If
 
@@ -1615,7 +1615,7 @@ Module Output
                     End If
 
                     If Form1.ILANG = 7 Then
-                        If Microsoft.VisualBasic.Left(txt, 1) = "#" Then
+                        If Microsoft.VisualBasic.Left(LineTxt, 1) = "#" Then
                             RepStrgAll(LineTxt, Chr(176), "{", txt1)
                             LineTxt = txt1
                             RepStrgAll(LineTxt, Chr(177), "}", txt1)
@@ -1671,11 +1671,11 @@ Module Output
                             RepStrgAll(txt1, "od", "do", LineTxt)
                         End If
                     End If
-                    ' This restore runs on the text built so far, before the current line is
-                    ' appended to it.
+                    ' This restore runs on the current line, before it is appended to the text
+                    ' built so far.
                     If Form1.ILANG = 7 Then
-                        txt1 = txt
-                        txt = C_STRING_treatment_rev(txt1)
+                        txt1 = LineTxt
+                        LineTxt = C_STRING_treatment_rev(txt1)
                     End If
 
                     ' Every line but the last is followed by "$%^&^%$" and the last is appended
@@ -1714,7 +1714,7 @@ Module Output
                 End If
 
                 If Form1.ILANG = 7 Then
-                    If Microsoft.VisualBasic.Left(txt, 1) = "#" Then
+                    If Microsoft.VisualBasic.Left(LineTxt, 1) = "#" Then
                         RepStrgAll(LineTxt, Chr(176), "{", txt1)
                         LineTxt = txt1
                         RepStrgAll(LineTxt, Chr(177), "}", txt1)
@@ -1771,8 +1771,8 @@ Module Output
                     End If
                 End If
                 If Form1.ILANG = 7 Then
-                    txt1 = txt
-                    txt = C_STRING_treatment_rev(txt1)
+                    txt1 = LineTxt
+                    LineTxt = C_STRING_treatment_rev(txt1)
                 End If
                 '
                 ' --------------------------------------------------------------
@@ -1846,8 +1846,9 @@ Module Output
         Dim delim As String = "##__delim__##"
         Dim FileName As String = Form1.InDirName & "\" & Out & ".csv"
         Dim NBox As Integer = 0
-        Dim BoxFirst(10000), BoxLast(10000) As Integer
-        Dim BoxLf(10000), BoxTp(10000), BoxWd(10000), BoxHt(10000) As Single
+        Dim NRec As Integer = System.IO.File.ReadAllLines(FileName).Length
+        Dim BoxFirst(NRec), BoxLast(NRec) As Integer
+        Dim BoxLf(NRec), BoxTp(NRec), BoxWd(NRec), BoxHt(NRec) As Single
         Dim MaxRt As Single = 0
         Dim Rec, Fld As String
         Dim f(10) As String
@@ -1947,31 +1948,32 @@ Module Output
         Dim ly4 As System.IO.StreamWriter
         Dim str3 As String
 
-        ' These arrays hold records 1 to 10000, so the file must not hold more records than that.
-        Dim LineEntity(10000) As Integer
+        ' These arrays hold records 1 to NRec, one slot for each line of the file.
+        Dim NRec As Integer = System.IO.File.ReadAllLines(Form1.InDirName + "\" + Out + ".csv").Length
+        Dim LineEntity(NRec) As Integer
 
         Dim i As Integer
 
-        Dim Y1(10000) As Single
-        Dim y2(10000) As Single
+        Dim Y1(NRec) As Single
+        Dim y2(NRec) As Single
 
-        Dim P1(10000) As Single
-        Dim p2(10000) As Single
-        Dim z(10000) As String
-        Dim k1(10000) As Single
+        Dim P1(NRec) As Single
+        Dim p2(NRec) As Single
+        Dim z(NRec) As String
+        Dim k1(NRec) As Single
         '
-        Dim L1(10000) As Single
-        Dim l2(10000) As Single
-        Dim l3(10000) As Single
-        Dim l4(10000) As Single
-        Dim L5(10000) As Integer
-        Dim l6(10000) As Integer
-        Dim s(10000) As String
+        Dim L1(NRec) As Single
+        Dim l2(NRec) As Single
+        Dim l3(NRec) As Single
+        Dim l4(NRec) As Single
+        Dim L5(NRec) As Integer
+        Dim l6(NRec) As Integer
+        Dim s(NRec) As String
 
-        Dim JJ(10000) As Integer
-        Dim k2(10000) As Integer
-        Dim k3(10000) As Integer
-        Dim LL(10000) As Integer
+        Dim JJ(NRec) As Integer
+        Dim k2(NRec) As Integer
+        Dim k3(NRec) As Integer
+        Dim LL(NRec) As Integer
 
         str2 = "##__delim__##"
         ' Minx starts at 0, so the shift never moves anything left. When every x is 0 or more,
@@ -1980,6 +1982,7 @@ Module Output
         Rtmax = 0
         ' FileShare.None keeps the file exclusively open while it is read.
         ly1 = New System.IO.FileStream(Form1.InDirName + "\" + Out + ".csv", System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.None)
+        Try
         Ly2 = New System.IO.StreamReader(ly1)
         '
         ' ------------------- FIRST SCAN OF THE ORIGINAL FILE for ENTITY, ID & RANGE
@@ -2069,7 +2072,9 @@ Module Output
             i = i + 1
         Loop
         Ly2.Close()
+        Finally
         ly1.Close()
+        End Try
         ' lui is the number of records read. Rtmax then becomes the right extent measured from the
         ' shifted origin: Minx -50 and a rightmost 400 give 460.
         lui = i - 1
