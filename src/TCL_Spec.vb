@@ -222,20 +222,25 @@ Module TCL_Spec
             If jlp > 0 Then
                 ICNT = ICNT + 1
                 ch = "tmp" & OC.BODY1(ICNT)
-                ' Three searches at depth 1: the close of the argument list, the open of the body
-                ' and the close of the body.
+                ' Three searches at depth 1: the close of a braced argument list, the open of the
+                ' body and the close of the body. With an unbraced argument name, the first brace
+                ' opens the body.
                 klp = InStr(jlp + 1, Form1.TxtAll, "{")
                 jfrom = klp + 1
 
-                Do
-                    llp = InStr(jfrom, Form1.TxtAll, "}")
-                    jfrom = llp + 1
-                Loop Until (ool1(llp) = 1)
+                If klp > jlp AndAlso Mid(Form1.TxtAll, jlp, klp - jlp).Split(New Char() {" "c, Chr(174)}, StringSplitOptions.RemoveEmptyEntries).Length > 2 Then
+                    mlp = klp
+                Else
+                    Do
+                        llp = InStr(jfrom, Form1.TxtAll, "}")
+                        jfrom = llp + 1
+                    Loop Until (ool1(llp) = 1)
 
-                Do
-                    mlp = InStr(jfrom, Form1.TxtAll, "{")
-                    jfrom = mlp + 1
-                Loop Until (ool1(mlp) = 1)
+                    Do
+                        mlp = InStr(jfrom, Form1.TxtAll, "{")
+                        jfrom = mlp + 1
+                    Loop Until (ool1(mlp) = 1)
+                End If
 
                 Do
                     nlp = InStr(jfrom, Form1.TxtAll, "}")
@@ -418,6 +423,9 @@ Module TCL_Spec
         MatchElse = 0
 
         jl1 = InStr(txt.ToLower, "if ")
+        Do While jl1 > 0 AndAlso (ool1(jl1) = 0 OrElse (jl1 > 1 AndAlso Mid(txt, jl1 - 1, 1) <> " " AndAlso Mid(txt, jl1 - 1, 1) <> Chr(174) AndAlso Mid(txt, jl1 - 1, 1) <> "["))
+            jl1 = InStr(jl1 + 1, txt.ToLower, "if ")
+        Loop
 
         If (jl1 = 0) Then
             TCL_IF_treatment = txt
@@ -713,7 +721,7 @@ skip15:
         Dim foreach_paren As Short
         Dim ool1(20000) As Short
 
-        Dim jl1, kl1, kl2, llq1 As Integer
+        Dim jl1, kl1, kl2, kl3, kl4, llq1 As Integer
 
         dp_calc(txt, ool1)
         jl1 = InStr(txt.ToLower, "foreach ")
@@ -723,14 +731,20 @@ skip15:
             Exit Function
         End If
 
-        ' The first brace pair after the keyword is the one split into statements.
+        ' The last brace pair of the statement, the body, is the one split into statements.
         foreach_paren = ool1(jl1)
         kl1 = InStr(jl1 + 1, txt, "{")
-        llq1 = kl1 + 1
         Do
-            kl2 = InStr(llq1, txt, "}")
-            llq1 = kl2 + 1
-        Loop Until ool1(kl2) = foreach_paren
+            llq1 = kl1 + 1
+            Do
+                kl2 = InStr(llq1, txt, "}")
+                llq1 = kl2 + 1
+            Loop Until ool1(kl2) = foreach_paren
+            kl3 = InStr(llq1, txt, "{")
+            kl4 = InStr(llq1, txt, Chr(174))
+            If kl3 = 0 OrElse ool1(kl3) <> foreach_paren OrElse (0 < kl4 AndAlso kl4 < kl3) Then Exit Do
+            kl1 = kl3
+        Loop
 
         TCL_FOREACH_treatment = Left(txt, jl1 - 1) + _
         bk(MID1(txt, jl1, kl1)) + Chr(174) + _
@@ -896,14 +910,14 @@ skip15:
         Fcomment = False
         doubleQ = False
         For i = 1 To Len(txt)
-            If Mid(txt, i, 2) = "//" And Not Ccomment Then
+            If Mid(txt, i, 2) = "//" And Not Ccomment And Not doubleQ Then
                 Ccomment = True
             ElseIf (Mid(txt, i, 1) = Chr(174) And Ccomment) Then
                 Ccomment = False
             End If
 
             If Not Ccomment Then
-                If Mid(txt, i, 2) = Chr(47) + Chr(42) And Not Fcomment Then
+                If Mid(txt, i, 2) = Chr(47) + Chr(42) And Not Fcomment And InStr(i + 2, txt, Chr(42) + Chr(47)) > 0 Then
                     Fcomment = True
                 ElseIf Mid(txt, i, 2) = Chr(42) + Chr(47) And Fcomment Then
                     Fcomment = False
@@ -1058,7 +1072,8 @@ skip15:
 
         dp_calc(txt, ool1)
         jl1 = InStr(txt, "{")
-        jl2 = InStr(txt, "-")
+        jl2 = InStr(txt, "  -   ")
+        If jl2 > 0 Then jl2 = jl2 + 2
 
         If jl1 = 0 AndAlso jl2 = 0 Then
             TCL_CASE_treatment = bk(txt)
