@@ -1,3 +1,5 @@
+Imports System.Text.RegularExpressions
+
 Module VB_specific
 
     ''' <summary>
@@ -95,6 +97,7 @@ Module VB_specific
                     ' steps back one so that Else line is processed on its own instead of being
                     ' merged. For example, j = 2 leaves i unchanged before the increment.
                     i = i + j - 2
+                    flag = False
                 Else
                     ' Skip the j - 1 lines already merged into s(i).
                     i = i + j - 1
@@ -378,7 +381,7 @@ Module VB_specific
                 ' The next unit's leading lines start right after this end.
                 n = i
                 nbegin = 0
-            ElseIf FirstWord(Form1.InTxt(i)).ToLower = "public" And InStr(Form1.InTxt(i).ToLower, "type") > 0 Then
+            ElseIf FirstWord(Form1.InTxt(i)).ToLower = "public" And Regex.IsMatch(Form1.InTxt(i), "^\s*public\s+type(\s|$)", RegexOptions.IgnoreCase) Then
                 ' Skip whole type declaration block
                 '
                 flag = True
@@ -447,7 +450,7 @@ Module VB_specific
                     Or Left$(TS, 4).ToLower = "enum" Or Left$(TS, 3).ToLower = "get" Or Left$(TS, 9).ToLower = "interface" _
                                 Or Left$(TS, 8).ToLower = "property" Or Left$(TS, 3).ToLower = "set" Or Left$(TS, 5).ToLower = "while" _
                                 Or Left$(TS, 3).ToLower = "try" _
-                                Or Left$(TS, 6).ToLower = "module" Or Left$(TS, 6).ToLower = "class" _
+                                Or Left$(TS, 6).ToLower = "module" Or Left$(TS, 5).ToLower = "class" _
                                 Or Left$(TS, 9).ToLower = "structure" _
                                 Or Left$(TS, 1).ToLower = "'" Then
                     ' 'End If' statement is to end a if statement
@@ -477,8 +480,8 @@ Module VB_specific
 
         ' x is passed ByVal by default, so the trim does not alter the caller's line.
         RemoveLeadingBlank(x)
-        ' Matching is by substring, and any line containing "lib" anywhere, in any case, is never
-        ' a start.
+        ' Matching is by substring, and a line naming an external Lib followed by a string, in
+        ' any case, is never a start.
         KK = (FirstWord(x).ToLower = "sub" Or FirstWord(x).ToLower = "function")
         If Not KK Then
             KK = (InStr(x.ToLower, "private") > 0 Or InStr(x.ToLower, "public") > 0 Or InStr(x.ToLower, "shared") > 0) _
@@ -490,7 +493,7 @@ Module VB_specific
         End If
 
         'Dec, 2006, necessary to add this extra check.
-        If InStr(x.ToLower, "lib") > 0 Then KK = False
+        If Regex.IsMatch(x, "\slib\s+""", RegexOptions.IgnoreCase) Then KK = False
         CodeUnitStart = KK
 
     End Function
