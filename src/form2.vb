@@ -610,8 +610,9 @@ Partial Public Class FORM2
 
         ' A 2-pixel pen is centred on the rectangle's edge. Starting at 1,1 with size 38 by 14,
         ' the border covers 0 to 40 across and 0 to 16 down, so it fits fully in a 40 by 16 area.
-        Dim TheDrawingPen As Pen = New Pen(System.Drawing.Color.FromArgb(Form1.BDR1), 2.0)
-        e.Graphics.DrawRectangle(TheDrawingPen, 1, 1, 38, 14)
+        Using TheDrawingPen As Pen = New Pen(System.Drawing.Color.FromArgb(Form1.BDR1), 2.0)
+            e.Graphics.DrawRectangle(TheDrawingPen, 1, 1, 38, 14)
+        End Using
     End Sub
     Private Sub PictureBox17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox17.Click
         GetColor(Form1.BDR2)
