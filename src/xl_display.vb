@@ -3,15 +3,15 @@ Option Explicit On
 Imports Microsoft.Office.Core
 Module XL_Display
     Sub XL_Show(ByVal Out As String)
-        ' Records are stored from index 1, one slot per file line, so a file with more than 9000
-        ' lines raises IndexOutOfRangeException.
-        Dim MNo(9000) As Integer
-        Dim LFn(9000), TPn(9000), WDn(9000), HTn(9000) As Single
-        Dim TS, TXNm(9000) As String
-        Dim FGn(9000), BGn(9000), BDRn(9000) As Integer
-        Dim SIZn(9000) As Single
-        Dim X1n(9000), y1n(9000), X2n(9000), y2n(9000) As Single
-        Dim ASn(9000), LTn(9000), Ccn(9000) As Integer
+        ' Records are stored from index 1, one slot per file line.
+        Dim NRec As Integer = IO.File.ReadAllLines(Form1.InDirName & "\" & Out & ".csv").Length
+        Dim MNo(NRec) As Integer
+        Dim LFn(NRec), TPn(NRec), WDn(NRec), HTn(NRec) As Single
+        Dim TS, TXNm(NRec) As String
+        Dim FGn(NRec), BGn(NRec), BDRn(NRec) As Integer
+        Dim SIZn(NRec) As Single
+        Dim X1n(NRec), y1n(NRec), X2n(NRec), y2n(NRec) As Single
+        Dim ASn(NRec), LTn(NRec), Ccn(NRec) As Integer
         Form1.MyWorkSheet = Form1.MyWorkBook.Sheets.Add()
         ' Excel sheet names are limited to 31 characters, so only the last 31 characters of the
         ' name are kept.
@@ -31,6 +31,7 @@ Module XL_Display
         Dim maxLFTn, maxWDTn As Single
         i = 1
         maxLFTn = 0
+        Try
         Do While InRdr.Peek <> -1
             buf = InRdr.ReadLine
             Call TakeHead(buf, delim, TS)
@@ -86,8 +87,10 @@ Module XL_Display
             ' The index advances even for skipped records, so slot i always matches file line i.
             i = i + 1
         Loop
+        Finally
         InRdr.Close()
         InStrm.Close()
+        End Try
 
         Dim lst As Long
         lst = i - 1
