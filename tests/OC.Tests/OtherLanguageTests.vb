@@ -6,7 +6,8 @@ Public Class OtherLanguageTests
         Dim svg As String = File.ReadAllText(Path.Combine(dir, "site", "oc", "total.svg"))
         Assert.Equal(3, TclTests.Diamonds(svg))
         Assert.Contains("switch (n)", svg)
-        Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "main.svg")))
+        ' A name holding "else" stays one word.
+        Assert.Contains("elsewhere=r", File.ReadAllText(Path.Combine(dir, "site", "oc", "main.svg")))
         Assert.True(File.Exists(Path.Combine(dir, "demo.log")))
     End Sub
 

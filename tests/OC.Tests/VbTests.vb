@@ -7,5 +7,7 @@ Public Class VbTests
         Assert.Contains("For i=1 To n" & vbLf, total.Replace(" " & vbLf, vbLf))
         Assert.Contains("For i=1 To n Step 2", total)
         Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "Show.svg")))
+        ' A name holding "lib" still starts a unit, and a decimal literal such as 1.5D is one token.
+        Assert.Contains("rate=1.5D", File.ReadAllText(Path.Combine(dir, "site", "oc", "LibraryRate.svg")))
     End Sub
 End Class

@@ -34,4 +34,8 @@ Module Demo
         End Select
         Call Report(Total(k))
     End Sub
+    Sub LibraryRate()
+        Dim rate As Decimal
+        rate = 1.5D
+    End Sub
 End Module

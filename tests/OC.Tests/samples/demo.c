@@ -28,9 +28,10 @@ int total(int n)
 }
 int main(void)
 {
-    int r;
+    int r, elsewhere;
     scanf("%d", &r);
     r = total(r);
+    elsewhere = r;
     printf("%d\n", r);
     return 0;
 }

@@ -33,3 +33,5 @@ catch
 end
 fprintf('%d\n', x);
 return
+function show
+disp('done');
