@@ -115,13 +115,13 @@ Module ListUtil
     
     Sub ListWrite(ByVal n As Integer, ByVal x() As String, ByVal head As String)
 		Dim i As Integer
-		Dim Line_Renamed As String
-		Line_Renamed = head
+		Dim LineText As String
+		LineText = head
 				
 		For i = 1 To n
-			Line_Renamed = Line_Renamed & x(i) & " "
+			LineText = LineText & x(i) & " "
 		Next i
         
-		Console.WriteLine(Line_Renamed)
+		Console.WriteLine(LineText)
 	End Sub
 End Module

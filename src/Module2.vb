@@ -28,7 +28,7 @@ Module Module2
 		Dim i As Integer
 		Dim tmp0_ar() As Integer
 		Dim tmp1_ar() As Integer
-		Dim j_Renamed As Integer
+		Dim j As Integer
 		
 		If Form1.ILANG = 1 Then
 			' pre-processing for pre1 (combine continuation lines)
@@ -191,14 +191,14 @@ nextchar:
 			Next i
 			For i = 1 To Len(tmp(p))
 				If StrComp(Mid(tmp(p), i, 1), "!") = 0 OrElse StrComp(Mid(tmp(p), i, 1), ";") = 0 OrElse StrComp(Mid(tmp(p), i, 1), """") = 0 Then
-					For j_Renamed = 1 To m
+					For j = 1 To m
 						' Only characters strictly between the quotes are blanked. An unclosed
 						' quote leaves tmp1_ar(m) at 0, so nothing in that span is blanked. At
 						' most 200 spans fit per line.
-						If tmp0_ar(j_Renamed) < i AndAlso i < tmp1_ar(j_Renamed) Then
+						If tmp0_ar(j) < i AndAlso i < tmp1_ar(j) Then
 							Mid(tmp(p), i, 1) = " "
 						End If
-					Next j_Renamed
+					Next j
 				End If
 			Next i
 		Next p
@@ -293,7 +293,7 @@ nextline3:
 		Dim tmp() As String
 		Dim itemcount As Integer
 		Dim separater As String
-		Dim j_Renamed As Integer
+		Dim j As Integer
 		
 		Dim Instr0 As String
 		For m = 1 To Form1.mline
@@ -303,9 +303,9 @@ nextline3:
 			y(m) = Instr0
 			' The buffer is cleared for every line because combine looks ahead past the last
 			' token. Tokens from the previous line would otherwise be read.
-			For j_Renamed = 1 To 5000
-				x(j_Renamed) = ""
-			Next j_Renamed
+			For j = 1 To 5000
+				x(j) = ""
+			Next j
 			ReDim tmp(1)
 			tmp(1) = y(m)
 			' A comment line is kept whole as a single token.
@@ -319,9 +319,9 @@ nextline3:
 			End If
 			' The tokens of line m are stored as z(m, 1..NItem(m)).
 			Form1.NItem(m) = itemcount
-			For j_Renamed = 1 To itemcount
-				Form1.z(m, j_Renamed) = x(j_Renamed)
-			Next j_Renamed
+			For j = 1 To itemcount
+				Form1.z(m, j) = x(j)
+			Next j
 		Next m
 	End Sub
 	
@@ -350,7 +350,7 @@ nextline3:
 		Dim sep As Integer
 		
 		Dim nnn As Integer
-		Dim j_Renamed As Integer
+		Dim j As Integer
 		Dim k As Integer
 		
 		' The first step only decides whether the line is a comment in the current language. Only
@@ -397,12 +397,12 @@ nextline3:
 				For k = sep + 1 To nnn
 					If StrComp(Mid(x, k, 1), " ") <> 0 Then
 						si = False
-						For j_Renamed = 1 To imax
-							If StrComp(ssep(j_Renamed), Mid(x, k, 1)) = 0 Then
-								key(j_Renamed) = key(j_Renamed) + 1
+						For j = 1 To imax
+							If StrComp(ssep(j), Mid(x, k, 1)) = 0 Then
+								key(j) = key(j) + 1
 								si = True
 							End If
-						Next j_Renamed
+						Next j
 						If si = False Then
 							imax = imax + 1
 							ssep(imax) = Mid(x, k, 1)
@@ -411,12 +411,12 @@ nextline3:
 					End If
 				Next k
 				nmax = 0
-				For j_Renamed = 1 To imax
-					If key(j_Renamed) > nmax Then
-						nmax = key(j_Renamed)
-						smax = ssep(j_Renamed)
+				For j = 1 To imax
+					If key(j) > nmax Then
+						nmax = key(j)
+						smax = ssep(j)
 					End If
-				Next j_Renamed
+				Next j
 				' The count of the most frequent non-space character is divided by the full
 				' length, spaces included. "c*********" gives 9/10 = 0.9. "!- - - -" gives 4/8 =
 				' 0.5.
