@@ -14,16 +14,16 @@ Module Module9
       Dim IS02() As Single, IS2() As Single
       Dim ISPC(), DataLine As String, TextData10 As String()
       Dim Color1 As String
-      ' Records are kept from index 1 and index 0 is unused. The arrays grow when more records
-      ' are read.
-      ReDim GraphText(10000)
-      ReDim LineX1(10000), LineY1(10000), LineX2(10000), LineY2(10000)
-      ReDim LineType(10000), ArrowSw(10000)
-      ReDim IX(10000), IY(10000), GraphType(10000)
-      ReDim TextData10(10000)
-      ReDim IS2(10000), IS02(10000)
-      ReDim ShapeID(10000), FGColor(10000), BGColor(10000)
-      ReDim BDRColor(10000), FontSz(10000), ISPC(1000)
+      ' Records are kept from index 1 and index 0 is unused, one slot for each line of the file.
+      Dim NRec As Integer = System.IO.File.ReadAllLines(Form1.InDirName & "\" & Out & ".csv").Length
+      ReDim GraphText(NRec)
+      ReDim LineX1(NRec), LineY1(NRec), LineX2(NRec), LineY2(NRec)
+      ReDim LineType(NRec), ArrowSw(NRec)
+      ReDim IX(NRec), IY(NRec), GraphType(NRec)
+      ReDim TextData10(NRec)
+      ReDim IS2(NRec), IS02(NRec)
+      ReDim ShapeID(NRec), FGColor(NRec), BGColor(NRec)
+      ReDim BDRColor(NRec), FontSz(NRec), ISPC(1000)
 
       DELIM = "##__delim__##"
       ' FileShare.None makes the open fail while another process has the chart file open.
@@ -36,12 +36,6 @@ Module Module9
       Try
       i = 1
       Do While sr8.Peek <> -1
-         If i > UBound(GraphType) Then
-            ReDim Preserve GraphText(2 * i), LineX1(2 * i), LineY1(2 * i), LineX2(2 * i), LineY2(2 * i)
-            ReDim Preserve LineType(2 * i), ArrowSw(2 * i), IX(2 * i), IY(2 * i), GraphType(2 * i)
-            ReDim Preserve TextData10(2 * i), IS2(2 * i), IS02(2 * i), ShapeID(2 * i)
-            ReDim Preserve FGColor(2 * i), BGColor(2 * i), BDRColor(2 * i), FontSz(2 * i)
-         End If
          DataLine = sr8.ReadLine()
          ' Fields are taken from the front of the line one at a time, so the order of these calls
          ' must follow the column order of the record.
