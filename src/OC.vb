@@ -323,7 +323,7 @@ Module OC
                 Call RepStrgAll(ss, Chr(181), "-", tt)
                 Call RepStrgAll(tt, Chr(182), "*", ss)
                 Call RepStrgAll(ss, Chr(183), "/", tt)
-                Call RepStrgAll(ss, Chr(184), """", tt)
+                Call RepStrgAll(tt, Chr(184), """", tt)
                 If Form1.ILANG = 7 Then    'C
                     Call RepStrgAll(tt, "[", "{", ss)
                     Call RepStrgAll(ss, "]", "}", tt)

@@ -18,6 +18,8 @@ Public Class FortranTests
         Next
         Dim line8 As String = File.ReadAllText(Path.Combine(site, "math/DEMO.htm")).Split({"[line 8]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
         Assert.Equal({"X", "X", "I"}, Regex.Matches(line8, "<m:m[in]>\s*([^<]*?)\s*</m:m[in]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+        ' The code page writes the division marker Chr(183) of a comment as "/".
+        Assert.Contains("SUM/N", File.ReadAllText(Path.Combine(site, "code/DEMO.htm")))
         Assert.False(File.Exists(Path.Combine(dir, "demo.log")))
         Assert.Equal(runs + 1, File.ReadAllLines(Path.Combine(OC.Form1.DR, "run.log")).Length)
     End Sub

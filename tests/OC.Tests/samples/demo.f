@@ -1,7 +1,7 @@
       PROGRAM DEMO
       INTEGER I, N
       REAL X
-C     COMPUTE A SUM
+C     COMPUTE A SUM·N
       N = 10
       X = 0.0
       DO 10 I = 1, N
