@@ -441,9 +441,9 @@ Module OmegaMath
                 OM_Wtr.WriteLine("<m:mrow>")
                 OM_Wtr.WriteLine("<m:mo>(</m:mo>")
                 OM_Wtr.WriteLine("<m:mo>/</m:mo>")
-                n1 = n - 2
+                n1 = n - 4
                 For i = 1 To n1
-                    x1(i) = x(i + 1)
+                    x1(i) = x(i + 2)
                 Next i
                 OM_expr(lvl + 1, OM_Wtr, n1, x1)
                 OM_Wtr.WriteLine("<m:mo>/</m:mo>")

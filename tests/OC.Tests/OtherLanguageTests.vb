@@ -19,5 +19,8 @@ Public Class OtherLanguageTests
         Assert.Equal(1, TclTests.Diamonds(svg))
         Assert.Contains("select case (n)", svg.ToLower())
         Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "show.svg")))
+        ' An array constructor keeps one "/" at each end.
+        Dim line6 As String = File.ReadAllText(Path.Combine(dir, "site", "math", "demo.htm")).Split({"[line 6]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
+        Assert.Equal({"v", "&larr;", "(", "/", "1", ",", "2", "/", ")"}, Regex.Matches(line6, "<m:m[io]>\s*([^<]*?)\s*</m:m[io]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
     End Sub
 End Class

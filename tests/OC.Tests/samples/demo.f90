@@ -1,8 +1,9 @@
 program demo
   implicit none
-  integer :: i, n
+  integer :: i, n, v(2)
   real :: x
   n = 10
+  v = (/ 1, 2 /)
   x = 0.0
   do i = 1, n
      x = x + i
