@@ -350,7 +350,7 @@ Module OmegaMath
                     GoTo Continue_2
                 End If                        'Added June 12, 2001
             Next i
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         ElseIf x(1).ToLower = "byref" OrElse x(1).ToLower = "byval" Then
             OM_Wtr.WriteLine("<m:mrow>")
             OM_Wtr.WriteLine("<m:mo>" & x(1) & "</m:mo>")
