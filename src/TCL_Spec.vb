@@ -22,7 +22,7 @@ Module TCL_Spec
         Dim doit As Boolean = False
 
         ' One entry per character plus one per line separator, so the joined text must fit in
-        ' 90000 positions. The depth array further on limits it to 20000.
+        ' 90000 positions.
         Dim tabkey(90000) As Integer
         Dim tabkey1() As Integer
         Dim ool1() As Short
@@ -183,7 +183,7 @@ Module TCL_Spec
 
         RemoveTrailingBlank(Form1.TxtAll)
 
-        ReDim ool1(20000)
+        ReDim ool1(Len(Form1.TxtAll))
         dp_calc(Form1.TxtAll, ool1)
         ICNT = 0
         iset = 1
@@ -406,7 +406,7 @@ Module TCL_Spec
         Dim depth_IF As Short
 
         Dim k, jl1, k1, kl1, kl2, kl3, kl4, kl5, llq1 As Integer
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim ElseIfC1 As Integer
 
@@ -576,7 +576,7 @@ skip15:
     Function TCL_FOR_treatment(ByVal txt As String) As String
 
         Dim tcl_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim jl1, kl1, kl2, kl3, kl4, kl5, kl6, kl7, kl8, llq1 As Integer
 
@@ -638,7 +638,7 @@ skip15:
     Function TCL_WHILE_treatment(ByVal txt As String) As String
 
         Dim while_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim jl1, kl1, kl2, kl3, kl4, llq1 As Integer
 
@@ -678,7 +678,7 @@ skip15:
     Function TCL_PROC_treatment(ByVal txt As String) As String
 
         Dim proc_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim jl1, kl1, kl2, kl3, kl4, llq1 As Integer
 
@@ -719,7 +719,7 @@ skip15:
     Function TCL_FOREACH_treatment(ByVal txt As String) As String
 
         Dim foreach_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim jl1, kl1, kl2, kl3, kl4, llq1 As Integer
 
@@ -756,7 +756,7 @@ skip15:
     Function TCL_SWITCH_treatment(ByVal txt As String, ByVal LVL As Integer) As String
 
         Dim switch_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
         Dim jl1, kl1, kl2, kl3, kl4, llq1 As Integer
         Dim [char] As Char
 
@@ -1066,7 +1066,7 @@ skip15:
     Function TCL_CASE_treatment(ByVal txt As String, ByVal LVL As Integer) As String
 
         Dim case_paren As Short
-        Dim ool1(20000) As Short
+        Dim ool1(Len(txt)) As Short
 
         Dim jl1, jl2, kl1, llq1 As Integer
 

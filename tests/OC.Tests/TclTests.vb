@@ -14,6 +14,11 @@ Public Class TclTests
         For Each box In {"for { set i 0 }", "foreach x", "while { $k &lt; 10 }", "switch $k", "default", "incr k", "return $total"}
             Assert.Contains(box, main)
         Next
+        ' A proc longer than 20000 characters.
+        File.WriteAllLines(Path.Combine("samples", "long.tcl"), {"proc long {} {"}.Concat(Enumerable.Range(1, 100).Select(Function(i) "    set v" & i & " """ & New String("x"c, 200) & """")).Concat({"}"}))
+        dir = Chart.Run("long.tcl", 6, 2)
+        Assert.Equal({"Analysis Completed !!!"}, Chart.Said())
+        Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "long.svg")))
     End Sub
 
     ''' <summary>The decisions of an SVG chart: polygons of four points (arrowheads have three).</summary>
