@@ -75,4 +75,10 @@ Module Chart
         If started Is Nothing Then f.Close()
         Return dir
     End Function
+
+    ''' <summary>The texts of the m:m[tags] elements of a math page's formula for a source line.</summary>
+    Function Formula(ByVal page As String, ByVal line As Integer, ByVal tags As String) As String()
+        Dim math As String = File.ReadAllText(page).Split({"[line " & line & "]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
+        Return Regex.Matches(math, "<m:m[" & tags & "]>\s*([^<]*?)\s*</m:m[" & tags & "]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToArray()
+    End Function
 End Module

@@ -16,8 +16,7 @@ Public Class FortranTests
         For Each frame As Match In Regex.Matches(File.ReadAllText(Path.Combine(site, "index.htm")), "src=""([^""]*)""")
             Assert.True(File.Exists(Path.Combine(site, frame.Groups(1).Value.Replace("\", "/"))), frame.Value)
         Next
-        Dim line8 As String = File.ReadAllText(Path.Combine(site, "math/DEMO.htm")).Split({"[line 8]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
-        Assert.Equal({"X", "X", "I"}, Regex.Matches(line8, "<m:m[in]>\s*([^<]*?)\s*</m:m[in]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+        Assert.Equal({"X", "X", "I"}, Chart.Formula(Path.Combine(site, "math/DEMO.htm"), 8, "in"))
         ' The code page writes the division marker Chr(183) of a comment as "/".
         Assert.Contains("SUM/N", File.ReadAllText(Path.Combine(site, "code/DEMO.htm")))
         Assert.False(File.Exists(Path.Combine(dir, "demo.log")))

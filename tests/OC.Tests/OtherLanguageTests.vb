@@ -20,7 +20,6 @@ Public Class OtherLanguageTests
         Assert.Contains("select case (n)", svg.ToLower())
         Assert.True(File.Exists(Path.Combine(dir, "site", "oc", "show.svg")))
         ' An array constructor keeps one "/" at each end.
-        Dim line6 As String = File.ReadAllText(Path.Combine(dir, "site", "math", "demo.htm")).Split({"[line 6]"}, StringSplitOptions.None)(1).Split({"</m:math>"}, StringSplitOptions.None)(0)
-        Assert.Equal({"v", "&larr;", "(", "/", "1", ",", "2", "/", ")"}, Regex.Matches(line6, "<m:m[io]>\s*([^<]*?)\s*</m:m[io]>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+        Assert.Equal({"v", "&larr;", "(", "/", "1", ",", "2", "/", ")"}, Chart.Formula(Path.Combine(dir, "site", "math", "demo.htm"), 6, "io"))
     End Sub
 End Class
